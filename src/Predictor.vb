@@ -7,12 +7,14 @@ Public Class Predictor
     Function GetSlope(ByVal currentError As Double, ByVal previousError As Double) As Double
         ' Ratio, not difference: errors 4 then 2 give 2; a zero current error gives infinity or
         ' NaN.
-        Return previousError / currentError
+        _CurrentSlope = previousError / currentError
+        Return _CurrentSlope
     End Function
 
     Function GetSlopeDecrease(ByVal currentSlope As Double, ByVal previousSlope As Double) As Double
         ' Positive when the slope shrinks: 2 then 1.5 gives 0.5.
-        Return previousSlope - currentSlope
+        _SlopeDecrease = previousSlope - currentSlope
+        Return _SlopeDecrease
     End Function
 
     Function PredictSlopeEndMoment(ByVal slopeDecrease As Double, ByVal time As Integer) As Integer
