@@ -14,18 +14,18 @@ Public Class Pulse
             ErrorDecreaseFactor = 0
         End If
 
-        Dim Error_Renamed As Double
-        Error_Renamed = targetTemperature - actualTemperature
+        Dim [Error] As Double
+        [Error] = targetTemperature - actualTemperature
 
         ' Heater on only below target; exactly at target it is off.
-        If Error_Renamed > 0 Then
+        If [Error] > 0 Then
             Result = True
         Else
             Result = False
         End If
 
 
-        PreviousError = Error_Renamed
+        PreviousError = [Error]
         TotalRunningTime += 1
 
         Return Result
